@@ -7,6 +7,7 @@ Public Class Board
     Private ReadOnly socat As Process
 
     Public Sub New()
+        IO.File.Delete(Port)
         socat = Process.Start("bash", IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "board") & " " & Port & " 30 230")
         Do Until IO.File.Exists(Port)
             Threading.Thread.Sleep(50)
@@ -16,6 +17,7 @@ Public Class Board
 
     Public Sub Dispose() Implements IDisposable.Dispose
         socat.Kill()
+        IO.File.Delete(Port)
     End Sub
 End Class
 
@@ -26,26 +28,39 @@ Public Class PICosciloTests
         Return CType(form.Controls.Find(name, True)(0), T)
     End Function
 
-    Private Sub Pump(ByVal done As Func(Of Boolean))
-        Dim timeout As Date = Now.AddSeconds(10)
+    Private Sub Pump(ByVal done As Func(Of Boolean), Optional ByVal seconds As Integer = 10)
+        Dim timeout As Date = Now.AddSeconds(seconds)
         Do Until done() OrElse Now > timeout
             Application.DoEvents()
             Threading.Thread.Sleep(10)
         Loop
     End Sub
 
+    ' Clicks the button and returns the text of the message box that the click showed, closing it.
+    Private Function Click(ByVal form As Form, ByVal button As String) As String
+        Dim message As String = Nothing
+        Using closer As New Timer()
+            closer.Interval = 200
+            AddHandler closer.Tick,
+                Sub()
+                    For Each box As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name = "MessageBoxForm").ToArray()
+                        message = box.GetType().GetProperty("UIAMessage", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(box)
+                        box.Close()
+                    Next
+                End Sub
+            closer.Start()
+            Find(Of Button)(form, button).PerformClick()
+        End Using
+        Return message
+    End Function
+
     Private Function Connected() As Form
         Dim form As New Global.PICoscilo.PICoscilo()
         form.Show()
         Find(Of ComboBox)(form, "cbbCOMPorts").SelectedItem = Board.Port
-        Find(Of Button)(form, "btnConnect").PerformClick()
+        Assert.Null(Click(form, "btnConnect"))
         Return form
     End Function
-
-    Private Sub Disconnect(ByVal form As Form)
-        Find(Of Button)(form, "btnDisconnect").PerformClick()
-        form.Dispose()
-    End Sub
 
     <Fact>
     Public Sub Start_lists_speeds_and_ports_and_enables_Connect_once_a_port_is_chosen()
@@ -66,9 +81,58 @@ Public Class PICosciloTests
 
     <Fact>
     Public Sub Connect_opens_the_chosen_port()
-        Dim form = Connected()
-        Assert.False(Find(Of Button)(form, "btnConnect").Enabled)
-        Assert.True(Find(Of Button)(form, "btnDisconnect").Enabled)
-        Disconnect(form)
+        Using form = Connected()
+            Assert.False(Find(Of Button)(form, "btnConnect").Enabled)
+            Assert.True(Find(Of Button)(form, "btnDisconnect").Enabled)
+            Click(form, "btnDisconnect")
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Received_samples_are_shown_and_drawn_with_the_newest_in_red()
+        Using form = Connected()
+            Dim box = Find(Of TextBox)(form, "txtDataReceived")
+            Pump(Function() box.Text <> "")
+            Pump(Function() False, 1)
+            Dim newest As Integer = CInt(box.Text)
+            Assert.Contains(newest, {30, 230})
+            Using picture As New Bitmap(form.ClientSize.Width, form.ClientSize.Height)
+                form.DrawToBitmap(picture, New Rectangle(Point.Empty, picture.Size))
+                Dim colors = Function(row As Integer) Enumerable.Range(0, 400).Select(Function(x) picture.GetPixel(x, row).ToArgb())
+                Assert.Contains(Color.GreenYellow.ToArgb(), colors(350 - 30))
+                Assert.Contains(Color.GreenYellow.ToArgb(), colors(350 - 230))
+                Assert.DoesNotContain(Color.GreenYellow.ToArgb(), colors(350 - 230 - 3))
+                Assert.Contains(Color.Red.ToArgb(), colors(350 - newest))
+            End Using
+            Click(form, "btnDisconnect")
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Disconnect_closes_the_port_and_a_port_chosen_while_connected_leaves_Connect_disabled()
+        Using form = Connected()
+            Find(Of ComboBox)(form, "cbbCOMPorts").SelectedIndex = 0
+            Assert.False(Find(Of Button)(form, "btnConnect").Enabled)
+            Assert.Null(Click(form, "btnDisconnect"))
+            Assert.True(Find(Of Button)(form, "btnConnect").Enabled)
+            Assert.False(Find(Of Button)(form, "btnDisconnect").Enabled)
+            Dim box = Find(Of TextBox)(form, "txtDataReceived")
+            box.Text = ""
+            Pump(Function() False, 1)
+            Assert.Equal("", box.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Connect_to_a_missing_port_shows_the_error_and_leaves_the_buttons()
+        Using form As New Global.PICoscilo.PICoscilo()
+            form.Show()
+            Dim ports = Find(Of ComboBox)(form, "cbbCOMPorts")
+            ports.SelectedItem = Board.Port
+            ports.Text = "/dev/ttyUSB_missing"
+            Assert.Contains("Exception", Click(form, "btnConnect"))
+            Assert.True(Find(Of Button)(form, "btnConnect").Enabled)
+            Assert.False(Find(Of Button)(form, "btnDisconnect").Enabled)
+        End Using
     End Sub
 End Class
