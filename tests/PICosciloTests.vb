@@ -54,9 +54,14 @@ Public Class PICosciloTests
         Return message
     End Function
 
-    Private Function Connected() As Form
+    Private Function Opened() As Form
         Dim form As New Global.PICoscilo.PICoscilo()
         form.Show()
+        Return form
+    End Function
+
+    Private Function Connected() As Form
+        Dim form = Opened()
         Find(Of ComboBox)(form, "cbbCOMPorts").SelectedItem = Board.Port
         Assert.Null(Click(form, "btnConnect"))
         Return form
@@ -64,8 +69,7 @@ Public Class PICosciloTests
 
     <Fact>
     Public Sub Start_lists_speeds_and_ports_and_enables_Connect_once_a_port_is_chosen()
-        Using form As New Global.PICoscilo.PICoscilo()
-            form.Show()
+        Using form = Opened()
             Dim ports = Find(Of ComboBox)(form, "cbbCOMPorts")
             Dim speeds = Find(Of ComboBox)(form, "cbbSpeeds")
             Assert.Equal({"9600", "19200", "38400", "57600", "115200"}, speeds.Items.Cast(Of String))
@@ -125,8 +129,7 @@ Public Class PICosciloTests
 
     <Fact>
     Public Sub Connect_to_a_missing_port_shows_the_error_and_leaves_the_buttons()
-        Using form As New Global.PICoscilo.PICoscilo()
-            form.Show()
+        Using form = Opened()
             Dim ports = Find(Of ComboBox)(form, "cbbCOMPorts")
             ports.SelectedItem = Board.Port
             ports.Text = "/dev/ttyUSB_missing"
