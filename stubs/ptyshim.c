@@ -22,7 +22,7 @@ int ioctl(int fd, unsigned long request, ...)
         real_ioctl = (int (*)(int, unsigned long, ...))dlsym(RTLD_NEXT, "ioctl");
     int result = real_ioctl(fd, request, arg);
     int modem = request == TIOCMGET || request == TIOCMSET || request == TIOCMBIS || request == TIOCMBIC;
-    if (result == 0 || !modem || (errno != ENOTTY && errno != EINVAL) || fd < 0 || fd >= 1024 || !arg)
+    if (result == 0 || !modem || (errno != ENOTTY && errno != EINVAL) || fd < 0 || fd >= 1024)
         return result;
     int *bits = arg;
     if (request == TIOCMGET) *bits = lines[fd];

@@ -54,6 +54,11 @@ Public Class PICosciloTests
         Return message
     End Function
 
+    ' Whether Connect and Disconnect are enabled.
+    Private Function Buttons(ByVal form As Form) As Boolean()
+        Return {Find(Of Button)(form, "btnConnect").Enabled, Find(Of Button)(form, "btnDisconnect").Enabled}
+    End Function
+
     Private Function Opened() As Form
         Dim form As New Global.PICoscilo.PICoscilo()
         form.Show()
@@ -76,8 +81,7 @@ Public Class PICosciloTests
             Assert.Equal("38400", speeds.Text)
             Assert.Equal(New Microsoft.VisualBasic.Devices.Computer().Ports.SerialPortNames, ports.Items.Cast(Of String))
             Assert.Contains(Board.Port, ports.Items.Cast(Of String))
-            Assert.False(Find(Of Button)(form, "btnConnect").Enabled)
-            Assert.False(Find(Of Button)(form, "btnDisconnect").Enabled)
+            Assert.Equal({False, False}, Buttons(form))
             ports.SelectedItem = Board.Port
             Assert.True(Find(Of Button)(form, "btnConnect").Enabled)
         End Using
@@ -86,8 +90,7 @@ Public Class PICosciloTests
     <Fact>
     Public Sub Connect_opens_the_chosen_port()
         Using form = Connected()
-            Assert.False(Find(Of Button)(form, "btnConnect").Enabled)
-            Assert.True(Find(Of Button)(form, "btnDisconnect").Enabled)
+            Assert.Equal({False, True}, Buttons(form))
             Click(form, "btnDisconnect")
         End Using
     End Sub
@@ -118,8 +121,7 @@ Public Class PICosciloTests
             Find(Of ComboBox)(form, "cbbCOMPorts").SelectedIndex = 0
             Assert.False(Find(Of Button)(form, "btnConnect").Enabled)
             Assert.Null(Click(form, "btnDisconnect"))
-            Assert.True(Find(Of Button)(form, "btnConnect").Enabled)
-            Assert.False(Find(Of Button)(form, "btnDisconnect").Enabled)
+            Assert.Equal({True, False}, Buttons(form))
             Dim box = Find(Of TextBox)(form, "txtDataReceived")
             box.Text = ""
             Pump(Function() False, 1)
@@ -134,8 +136,7 @@ Public Class PICosciloTests
             ports.SelectedItem = Board.Port
             ports.Text = "/dev/ttyUSB_missing"
             Assert.Contains("Exception", Click(form, "btnConnect"))
-            Assert.True(Find(Of Button)(form, "btnConnect").Enabled)
-            Assert.False(Find(Of Button)(form, "btnDisconnect").Enabled)
+            Assert.Equal({True, False}, Buttons(form))
         End Using
     End Sub
 End Class
