@@ -104,8 +104,9 @@ Public Class PICoscilo
         'if there is something in the buffer
         If (serialPort.BytesToRead <> 0) Then
             ' DataReceived is raised on a secondary thread, so the read and the control updates
-            ' are moved to the UI thread with Invoke.
-            txtDataReceived.Invoke(New myDelegate(AddressOf updateData))
+            ' are moved to the UI thread with BeginInvoke, which does not wait for it: Close waits
+            ' for this thread, and would hang if this thread waited for the UI thread.
+            txtDataReceived.BeginInvoke(New myDelegate(AddressOf updateData))
 
         End If
 
@@ -114,18 +115,21 @@ Public Class PICoscilo
 
     Sub updateData()
 
-        Cislo = serialPort.ReadByte
+        ' Every byte that came in together is read, as long as the port is still open.
+        Do While serialPort.IsOpen AndAlso serialPort.BytesToRead <> 0
+            Cislo = serialPort.ReadByte
 
-        txtDataReceived.Text = CStr(Cislo)
+            txtDataReceived.Text = CStr(Cislo)
 
-        ' Xko runs 1 to 400 and then wraps to 0, so it always indexes within Y.
-        If Xko < 400 Then
-            Xko = Xko + 1
-        Else
-            Xko = 0
-        End If
+            ' Xko runs 1 to 400 and then wraps to 0, so it always indexes within Y.
+            If Xko < 400 Then
+                Xko = Xko + 1
+            Else
+                Xko = 0
+            End If
 
-        Y(Xko) = Cislo
+            Y(Xko) = Cislo
+        Loop
 
         Refresh()
 
@@ -153,6 +157,9 @@ Public Class PICoscilo
                 e.Graphics.DrawLine(BlackPen, Xi, (350 - Y(Xi)), (Xi + 1), (350 - Y(Xi + 1)))
             End If
         Next
+
+        BlackPen.Dispose()
+        RedPen.Dispose()
 
     End Sub
 

@@ -98,9 +98,13 @@ Public Class PICosciloTests
     <Fact>
     Public Sub Received_samples_are_shown_and_drawn_with_the_newest_in_red()
         Using form = Connected()
+            ' The bytes that come in while the form is busy arrive together, and all of them are read.
+            Threading.Thread.Sleep(500)
             Dim box = Find(Of TextBox)(form, "txtDataReceived")
             Pump(Function() box.Text <> "")
             Pump(Function() False, 1)
+            Dim port As IO.Ports.SerialPort = form.GetType().GetProperty("serialPort", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(form)
+            Assert.InRange(port.BytesToRead, 0, 5)
             Dim newest As Integer = CInt(box.Text)
             Assert.Contains(newest, {30, 230})
             Using picture As New Bitmap(form.ClientSize.Width, form.ClientSize.Height)
