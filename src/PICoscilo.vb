@@ -141,7 +141,7 @@ Public Class PICoscilo
     ByVal e As System.Windows.Forms.PaintEventArgs) _
     Handles Me.Paint
 
-        Dim BlackPen As New Pen(Color.GreenYellow, 3)
+        Dim GreenPen As New Pen(Color.GreenYellow, 3)
         Dim RedPen As New Pen(Color.Red, 4)
 
         e.Graphics.Clear(Color.Black)
@@ -154,11 +154,11 @@ Public Class PICoscilo
                 ' segment that starts at the newest sample is red.
                 e.Graphics.DrawLine(RedPen, Xi, (350 - Y(Xi)), (Xi + 1), (350 - Y(Xi + 1)))
             Else
-                e.Graphics.DrawLine(BlackPen, Xi, (350 - Y(Xi)), (Xi + 1), (350 - Y(Xi + 1)))
+                e.Graphics.DrawLine(GreenPen, Xi, (350 - Y(Xi)), (Xi + 1), (350 - Y(Xi + 1)))
             End If
         Next
 
-        BlackPen.Dispose()
+        GreenPen.Dispose()
         RedPen.Dispose()
 
     End Sub
