@@ -1,7 +1,7 @@
 Namespace My.Resources
     
     '''<summary>
-    '''  Trieda prostriedkov so silnym typom, pre h\u013Eadanie lokalizovan\u00FDch re\u0165azcov at.
+    '''  Trieda prostriedkov so silnym typom, pre hľadanie lokalizovaných reťazcov at.
     '''</summary>
     <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Resources.Tools.StronglyTypedResourceBuilder", "2.0.0.0"),  _
      Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
@@ -14,7 +14,7 @@ Namespace My.Resources
         Private resourceCulture As Global.System.Globalization.CultureInfo
         
         '''<summary>
-        '''  Vr\u00E1ti\u0165 sp\u00E4\u0165 s pou\u017Eit\u00EDm tejto triedy zap\u00EDsan\u00FD dopytovan\u00FD objekt ResourceManager.
+        '''  Vrátiť späť s použitím tejto triedy zapísaný dopytovaný objekt ResourceManager.
         '''</summary>
         <Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)>  _
         Friend ReadOnly Property ResourceManager() As Global.System.Resources.ResourceManager
@@ -28,8 +28,8 @@ Namespace My.Resources
         End Property
         
         '''<summary>
-        '''  Pre\u0165a\u017E vlastnos\u0165 CurrentUICulture aktu\u00E1lneho vl\u00E1kna pre v\u0161etky
-        '''  vyh\u013Ead\u00E1vania prostriedkov, ktor\u00E9 pou\u017E\u00EDvaj\u00FA túto triedu prostriedkov so silnym typom.
+        '''  Preťaž vlastnosť CurrentUICulture aktuálneho vlákna pre všetky
+        '''  vyhľadávania prostriedkov, ktoré používajú túto triedu prostriedkov so silnym typom.
         '''</summary>
         <Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)>  _
         Friend Property Culture() As Global.System.Globalization.CultureInfo
