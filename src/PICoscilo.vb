@@ -36,7 +36,6 @@ Public Class PICoscilo
         For Xi = 0 To 400
             Y(Xi) = 0
         Next
-        Xi = 0
 
     End Sub
 
