@@ -53,7 +53,7 @@ Public Class PICoscilo
     Private Sub btnConnect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnConnect.Click
 
         ' Settings such as PortName cannot be changed while the port is open.
-        If (serialPort.IsOpen = True) Then
+        If serialPort.IsOpen Then
             serialPort.Close()
         End If
 
